@@ -6,12 +6,11 @@ Public Class MainFormTests
     ReadOnly dir As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())).FullName
     Dim form As QL.MainForm
 
-    Private Function Open(ByVal ParamArray lines() As String) As QL.MainForm
+    Private Sub Open(ByVal ParamArray lines() As String)
         IO.File.WriteAllLines(dataFile, lines)
         form = QL.My.MyProject.Forms.MainForm
         form.Show()
-        Return form
-    End Function
+    End Sub
 
     ' An executable script in the test folder that leaves name.ran behind when it runs.
     Private Function Script(ByVal name As String) As String
