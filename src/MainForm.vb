@@ -144,18 +144,18 @@ Public Class MainForm
                     Dim runThis2 As String = ""
                     ' Each %s% takes the next argument in order. For "a%s%b%s%c" with arguments x
                     ' and y this gives "axbyc"; for "%s%b" with x, "xb". A trailing %s% adds
-                    ' nothing after its argument. There must be at least as many arguments as
-                    ' placeholders.
-                    For Each arg As String In System.Text.RegularExpressions.Regex.Split(runThis, "%s%")
+                    ' nothing after its argument. With fewer arguments than placeholders the error
+                    ' dialog is shown.
+                    Try
+                        For Each arg As String In System.Text.RegularExpressions.Regex.Split(runThis, "%s%")
                             If counter < System.Text.RegularExpressions.Regex.Split(runThis, "%s%").Length Then
                                 runThis2 = runThis2 & arg & commandLine(counter)
                                 counter = counter + 1
                             Else    'Adds the last segment to the run string who's end is not specified, so nothing is added
                                 runThis2 = runThis2 & arg & ""
                             End If
-                    Next
+                        Next
 
-                    Try
                         System.Diagnostics.Process.Start(runThis2)
 
                         TextBox1.Clear()

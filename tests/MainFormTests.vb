@@ -102,16 +102,20 @@ Public Class MainFormTests
 
     <Fact>
     Public Sub ErrorDialogShowsWhenTargetCannotStart()
-        Open("m" & Chr(255) & dir & "/missing.sh")
-        Dim shown As String = Nothing
-        WhenShown(Of QL.myErr)(Sub(dialog)
-                                   shown = dialog.Label1.Text
-                                   dialog.OK_Button.PerformClick()
-                               End Sub)
-        Enter("m")
-        Assert.Equal("Error: File could not be found or file could not be run.", shown)
-        Assert.Equal("", form.TextBox1.Text)
-        Assert.False(form.Visible)
+        Open("m" & Chr(255) & dir & "/missing.sh", "s" & Chr(255) & "/bin/%s%")
+        ' A %s% template with fewer arguments than placeholders cannot be started either.
+        For Each input As String In {"m", "s"}
+            Dim shown As String = Nothing
+            WhenShown(Of QL.myErr)(Sub(dialog)
+                                       shown = dialog.Label1.Text
+                                       dialog.OK_Button.PerformClick()
+                                   End Sub)
+            form.Show()
+            Enter(input)
+            Assert.Equal("Error: File could not be found or file could not be run.", shown)
+            Assert.Equal("", form.TextBox1.Text)
+            Assert.False(form.Visible)
+        Next
     End Sub
 
     <Fact>
