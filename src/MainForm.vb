@@ -42,14 +42,14 @@ Public Class MainForm
         ' Id 100 must match the check in WndProc and the UnregisterHotKey call on closing.
         RegisterHotKey(Me.Handle, 100, MOD_ALT, Keys.Q)
         ' OpenOrCreate creates an empty data file on first run, so nothing is loaded.
-        Dim efs As New IO.StreamReader(IO.File.Open(dataFileLocation, IO.FileMode.OpenOrCreate))
+        Dim reader As New IO.StreamReader(IO.File.Open(dataFileLocation, IO.FileMode.OpenOrCreate))
 
         TextBox1.AutoCompleteMode = AutoCompleteMode.SuggestAppend
         TextBox1.AutoCompleteSource = AutoCompleteSource.CustomSource
 
-        While efs.Peek <> -1
+        While reader.Peek <> -1
             Dim currentLine As String
-            currentLine = efs.ReadLine()
+            currentLine = reader.ReadLine()
             ' Each line is a keyword, the character Chr(255), then the command template. A line
             ' without Chr(255) or a keyword already added makes Add throw, so keywords must be
             ' unique.
@@ -59,7 +59,7 @@ Public Class MainForm
 
         TextBox1.AutoCompleteCustomSource = autoList
 
-        efs.Dispose()
+        reader.Dispose()
 
     End Sub
 
@@ -75,21 +75,21 @@ Public Class MainForm
         commandTable.Clear()
         autoList.Clear()
 
-        Dim efs As New IO.StreamReader(IO.File.Open(dataFileLocation, IO.FileMode.OpenOrCreate))
+        Dim reader As New IO.StreamReader(IO.File.Open(dataFileLocation, IO.FileMode.OpenOrCreate))
 
         TextBox1.AutoCompleteMode = AutoCompleteMode.SuggestAppend
         TextBox1.AutoCompleteSource = AutoCompleteSource.CustomSource
 
-        While efs.Peek <> -1
+        While reader.Peek <> -1
             Dim currentLine As String
-            currentLine = efs.ReadLine()
+            currentLine = reader.ReadLine()
             commandTable.Add(currentLine.Split(Chr(255))(0), currentLine.Split(Chr(255))(1))
             autoList.Add(currentLine.Split(Chr(255))(0))
         End While
 
         TextBox1.AutoCompleteCustomSource = autoList
 
-        efs.Dispose()
+        reader.Dispose()
 
     End Sub
 

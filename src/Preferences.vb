@@ -14,17 +14,17 @@ Public Class Preferences
         ' MainForm reads this file back line by line. Rows without a keyword are left out, and only
         ' the first row of a keyword is written, because MainForm adds each keyword once.
         Dim written As New Hashtable
-        Dim efs As New IO.StreamWriter(Application.StartupPath & "\data.dat", False)
+        Dim writer As New IO.StreamWriter(Application.StartupPath & "\data.dat", False)
 
         For Each row As DataGridViewRow In DataGridView1.Rows
             Dim keyword As String = CStr(row.Cells(0).Value)
             If Not String.IsNullOrEmpty(keyword) AndAlso Not written.Contains(keyword) Then
                 written.Add(keyword, Nothing)
-                efs.WriteLine(keyword & Chr(255) & CStr(row.Cells(1).Value))
+                writer.WriteLine(keyword & Chr(255) & CStr(row.Cells(1).Value))
             End If
         Next
 
-        efs.Dispose()
+        writer.Dispose()
 
         Me.DialogResult = Windows.Forms.DialogResult.OK
     End Sub
