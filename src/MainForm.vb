@@ -128,7 +128,7 @@ Public Class MainForm
             Dim commandLine() As String
             ' Arguments are split on spaces, so an argument cannot itself contain a space.
             ' Repeated spaces produce no empty arguments.
-            commandLine = TextBox1.Text.Split(New [String]() {" "}, System.StringSplitOptions.RemoveEmptyEntries)
+            commandLine = TextBox1.Text.Split(New String() {" "}, System.StringSplitOptions.RemoveEmptyEntries)
 
 
 
@@ -151,8 +151,8 @@ Public Class MainForm
                             If counter < System.Text.RegularExpressions.Regex.Split(runThis, "%s%").Length Then
                                 runThis2 = runThis2 & arg & commandLine(counter)
                                 counter = counter + 1
-                            Else    'Adds the last segment to the run string who's end is not specified, so nothing is added
-                                runThis2 = runThis2 & arg & ""
+                            Else    'Adds the last segment, which no argument follows
+                                runThis2 = runThis2 & arg
                             End If
                         Next
 
@@ -222,9 +222,7 @@ Public Class MainForm
                     Next
 
                     Try
-                        Dim startProcessAttempt As String = commandArray(0) & middle.Remove(middle.Length - 1) & commandArray(1)
-
-                        System.Diagnostics.Process.Start(startProcessAttempt)
+                        System.Diagnostics.Process.Start(commandArray(0) & middle.Remove(middle.Length - 1) & commandArray(1))
 
                         TextBox1.Clear()
                         Me.Hide()
